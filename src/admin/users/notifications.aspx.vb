@@ -7,7 +7,8 @@ Partial Class admin_users_notifications
     Implements System.Web.SessionState.IRequiresSessionState
 
     Public Sub New()
-        AddHandler RadGrid1.ItemDataBound, AddressOf RadGrid1_ItemDataBound
+        ' RadGrid1 exists once FrameworkInitialize has built the control tree, before Init.
+        AddHandler Init, Sub() AddHandler RadGrid1.ItemDataBound, AddressOf RadGrid1_ItemDataBound
     End Sub
 
 #Region "Page Events"
@@ -101,6 +102,12 @@ Partial Class admin_users_notifications
                 RadGrid1.Rebind()
 
         End Select
+    End Sub
+
+    Protected Sub RadGrid1_ItemDataBound(sender As Object, e As Telerik.Web.UI.GridItemEventArgs)
+        ' The toggle item's Value carries the row's NotificationID and, in field 1, its EmailTemplateID.
+        Dim Menu As Telerik.Web.UI.RadMenu = e.Item.FindControl("RadMenu1")
+        Menu.Items(0).Items(0).Value = DataBinder.Eval(e.Item.DataItem, "NotificationID") & "¿" & DataBinder.Eval(e.Item.DataItem, "EmailTemplateID")
     End Sub
 
     Protected Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.Web.UI.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
