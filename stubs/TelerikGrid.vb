@@ -188,7 +188,7 @@ Namespace Telerik.Web.UI
             Dim Rows = Source.Cast(Of Object)()
             If SortExpression <> "" Then
                 Dim Key As Func(Of Object, Object) = Function(row) DataBinder.Eval(row, SortExpression)
-                Rows = If(SortDescending, Rows.OrderByDescending(Key), Rows.OrderBy(Key))
+                Rows = If(SortDescending, Rows.OrderByDescending(Key), Rows.OrderBy(Key)).ToList()
             End If
             Dim PageCount = 1
             If AllowPaging Then
