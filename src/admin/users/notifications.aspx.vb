@@ -83,8 +83,7 @@ Partial Class admin_users_notifications
         ' current value raises no change event.
         GridActionsComboBox.SelectedValue = "Grid Layout Actions..."
 
-        Dim CallBackFunc As String = "displayPopupMessage('Grid Settings Successfully Saved.');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", CallBackFunc.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "displayPopupMessage('Grid Settings Successfully Saved.');", True)
     End Sub
 #End Region
 
@@ -92,7 +91,7 @@ Partial Class admin_users_notifications
     Protected Sub RadMenu1_ItemClick(sender As Object, e As Telerik.Web.UI.RadMenuEventArgs)
         ' Menu item values hold fields separated by "¿"; the second field identifies the
         ' notification to toggle.
-        Dim Values() As String = e.Item.Value.ToString.Split("¿"c)
+        Dim Values() As String = e.Item.Value.Split("¿"c)
 
         ' The action is matched on the menu item's display text, so renaming that item in the
         ' markup silently disables the toggle.
