@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>The jobs of the notifications page, each through the site as a browser uses it.</summary>
+''' <summary>What the notifications page does, each through the site as a browser uses it.</summary>
 Public Class NotificationsTests
     Implements IClassFixture(Of Site)
 
@@ -21,7 +21,7 @@ Public Class NotificationsTests
     End Function
 
     <Fact>
-    Sub Job1_ShowsTheUsersNotifications()
+    Sub ShowsTheUsersNotifications()
         Dim Html = SignedIn().OpenNotifications("Jane Doe")
         Assert.Contains("the user <strong>'Jane Doe'</strong>", Html)
         Dim Rows = Browser.Rows()
@@ -34,7 +34,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job2_TogglesOneNotification()
+    Sub TogglesOneNotification()
         SignedIn().OpenNotifications("Amy Chen")
         Browser.PostBack("RadGrid1$Item1$RadMenu1", "0:0")
         Dim Expected = Enumerable.Repeat("yes", 10).ToArray()
@@ -47,7 +47,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job3_EnablesAllNotifications()
+    Sub EnablesAllNotifications()
         SignedIn().OpenNotifications("Carl Jones")
         Browser.PostBack("DisableAllNotificationsButton")
         Browser.PostBack("EnableAllNotificationsButton")
@@ -57,7 +57,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job4_DisablesAllNotifications()
+    Sub DisablesAllNotifications()
         SignedIn().OpenNotifications("Carl Jones")
         Browser.PostBack("DisableAllNotificationsButton")
         Assert.All(Browser.Rows(), Sub(row) Assert.Equal("no", row(2)))
@@ -67,7 +67,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job5_SavesTheGridLayoutForTheUserAndScreenResolution()
+    Sub SavesTheGridLayoutForTheUserAndScreenResolution()
         SignedIn(screenResolution:="1280x1024").OpenNotifications("Jane Doe")
         Dim Html = Browser.PostBack("GridActionsComboBox", "", New Dictionary(Of String, String) From {{"GridActionsComboBox", "0"}})
         Assert.Equal(14, Browser.Rows().Count)
@@ -84,7 +84,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job6_PagesAndSortsTheGrid()
+    Sub PagesAndSortsTheGrid()
         SignedIn().OpenNotifications("Jane Doe")
         Browser.PostBack("RadGrid1", "Page$1")
         Assert.Equal({"Password deleted", "Password expiring soon", "User account added to a security group", "User account disabled"},
@@ -98,7 +98,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job7_NotificationGroupsLockTheBulkLinks()
+    Sub NotificationGroupsLockTheBulkLinks()
         Dim Html = SignedIn().OpenNotifications("Bob Smith")
         Assert.Contains("<div id=""NotificationAlert"">", Html)
         Assert.Contains("<a id=""EnableAllNotificationsButton"" class=""aspNetDisabled stLink_Disabled"">", Html)
@@ -107,7 +107,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job9_RedirectsAccountsWithoutTheRole()
+    Sub RedirectsAccountsWithoutTheRole()
         SignedIn("helpdesk")
         Browser.Open(Page)
         Assert.Equal("/error/nonsecurityadmin.aspx", Browser.Url.AbsolutePath)
@@ -115,7 +115,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job10_SendsToTheSignInAndBack()
+    Sub SendsToTheSignInAndBack()
         Browser.Open(Page)
         Assert.Equal("/signin.aspx", Browser.Url.AbsolutePath)
         Dim SignInPage = Browser.Url.PathAndQuery
@@ -127,7 +127,7 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
-    Sub Job11_ReturnsToUserAccounts()
+    Sub ReturnsToUserAccounts()
         SignedIn().OpenNotifications("Jane Doe")
         Browser.PostBack("ReturnButton")
         Assert.Equal("/admin/users/default.aspx", Browser.Url.AbsolutePath)
@@ -147,7 +147,7 @@ Public Class PassiveNodeTests
     End Sub
 
     <Fact>
-    Sub Job8_PassiveNodeLocksTheBulkLinksAndLayoutBox()
+    Sub PassiveNodeLocksTheBulkLinksAndLayoutBox()
         Browser.SignIn("admin")
         Dim Html = Browser.OpenNotifications("Jane Doe")
         Assert.Contains("<a id=""EnableAllNotificationsButton"" class=""aspNetDisabled stLink_Disabled"">", Html)
